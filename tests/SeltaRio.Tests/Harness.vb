@@ -45,6 +45,11 @@ Friend Module Harness
         Return main
     End Function
 
+    ''' <summary>The rows of the address book editor's grid.</summary>
+    Function Grid(editor As frmAddress) As DataTable
+        Return CType(editor.DataGrid1.DataSource, DataSet).Tables("AddressTable")
+    End Function
+
     ''' <summary>The [MAILADDRESS] column of a recipient list, top to bottom.</summary>
     Function Addresses(list As ListView) As String()
         Return list.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(2).Text).ToArray()
@@ -55,7 +60,7 @@ End Module
 ''' <summary>
 ''' Answers each modal window once, as it opens: a MessageBox with the next of the given results (OK
 ''' when none is left), keeping its text in Messages; any other form with the handler given for its
-''' type.
+''' type, closing the form when the handler fails (Dispose throws that failure); any other with Cancel.
 ''' </summary>
 Friend Class User
     Implements IDisposable
@@ -63,7 +68,9 @@ Friend Class User
     Public ReadOnly Messages As New List(Of String)
     Private ReadOnly results As Queue(Of DialogResult)
     Private ReadOnly handlers As New Dictionary(Of Type, Action(Of Form))
+    Private ReadOnly files As New Queue(Of KeyValuePair(Of FileDialog, String))
     Private ReadOnly seen As New HashSet(Of Form)
+    Private failure As Exception
     Private WithEvents tmr As New Timer With {.Interval = 50}
 
     Sub New(ParamArray answers() As DialogResult)
@@ -76,22 +83,46 @@ Friend Class User
         Return Me
     End Function
 
+    ''' <summary>The next file dialog that opens is answered with this path and its open or save button.</summary>
+    Sub ChooseFile(dialog As FileDialog, path As String)
+        files.Enqueue(New KeyValuePair(Of FileDialog, String)(dialog, path))
+    End Sub
+
+    Private Shared Sub Choose(dialog As FileDialog, path As String)
+        Dim field = Function(name As String) CType(GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog), Control)
+        field("fileNameComboBox").Text = path
+        CType(field("openSaveButton"), Button).PerformClick()
+    End Sub
+
     Private Sub tmr_Tick(sender As Object, e As EventArgs) Handles tmr.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not f.Modal OrElse Not seen.Add(f) Then Continue For
             If f.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(f.GetType().GetProperty("UIAMessage", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = If(results.Count > 0, results.Dequeue(), DialogResult.OK)
+            ElseIf f.GetType().Name = "DialogForm" AndAlso files.Count > 0 Then
+                Dim pick = files.Dequeue()
+                f.BeginInvoke(Sub() Choose(pick.Key, pick.Value))
             ElseIf handlers.ContainsKey(f.GetType()) Then
                 ' Run after this tick, so that the timer answers what the handler opens.
                 Dim form As Form = f
-                f.BeginInvoke(Sub() handlers(form.GetType())(form))
+                f.BeginInvoke(Sub()
+                                  Try
+                                      handlers(form.GetType())(form)
+                                  Catch ex As Exception
+                                      failure = ex
+                                      form.Close()
+                                  End Try
+                              End Sub)
+            Else
+                f.DialogResult = DialogResult.Cancel
             End If
         Next
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         tmr.Dispose()
+        If failure IsNot Nothing Then Throw failure
     End Sub
 
 End Class

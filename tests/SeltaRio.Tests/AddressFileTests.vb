@@ -1,0 +1,106 @@
+''' <summary>Jobs 3 and 4: the main window's ファイル menu and the address book editor.</summary>
+Public Class AddressFileTests
+
+    Private Shared Function IniLines() As String()
+        Return File.ReadAllLines(Path.Combine(MyDataFolder, "mailsender.ini"))
+    End Function
+
+    <Fact>
+    Sub OpenListsAnotherFileRecordsItAndAsksBeforeClearingRecipients()
+        Using main As frmMain = StartMain("A,Alice,alice@example.com"), user As New User(DialogResult.No, DialogResult.Yes)
+            Dim other As String = Path.Combine(MyDataFolder, "other.csv")
+            File.WriteAllLines(other, {"O,Oscar,oscar@example.com"})
+            main.btnAllTaisho.PerformClick()
+            main.MenuItem20.PerformClick()
+            Assert.Equal({"alice@example.com"}, Addresses(main.lvTaisho))
+            user.ChooseFile(main.OpenFileDialog1, other)
+            main.MenuItem20.PerformClick()
+            Assert.Equal(2, user.Messages.Count)
+            Assert.Equal({"oscar@example.com"}, Addresses(main.lvKoho))
+            Assert.Empty(main.lvTaisho.Items)
+            Assert.Contains("AddressList:" & other, IniLines())
+            File.AppendAllLines(other, {"P,Pat,pat@example.com"})
+            main.MenuItem7.PerformClick()
+            Assert.Equal({"oscar@example.com", "pat@example.com"}, Addresses(main.lvKoho))
+        End Using
+    End Sub
+
+    <Fact>
+    Sub NewOpensEmptyEditorWhoseSaveAsksForANameAndRecordsIt()
+        Using main As frmMain = StartMain("A,Alice,alice@example.com"), user As New User
+            Dim named As String = Path.Combine(MyDataFolder, "named.csv")
+            Dim rowsAtStart As Integer = -1
+            user.Answer(Of frmAddress)(Sub(a)
+                                          rowsAtStart = Grid(a).Rows.Count
+                                          Grid(a).Rows.Add("N", "Nana", "nana@example.com")
+                                          user.ChooseFile(a.SaveFileDialog1, named)
+                                          a.btnSave.PerformClick()
+                                      End Sub)
+            main.MenuItem2.PerformClick()
+            Assert.Equal(0, rowsAtStart)
+            Assert.Equal({"N,Nana,nana@example.com"}, File.ReadAllLines(named))
+            Assert.Contains("AddressList:" & named, IniLines())
+            Assert.Equal({"nana@example.com"}, Addresses(main.lvKoho))
+        End Using
+    End Sub
+
+    <Fact>
+    Sub EditorWritesTypedRowsOnSaveAndNothingOnCancel()
+        Using main As frmMain = StartMain("A,Alice,alice@example.com"), user As New User
+            user.Answer(Of frmAddress)(Sub(a)
+                                          Grid(a).Rows.Add("B", "Bob", "bob@example.com")
+                                          a.btnSave.PerformClick()
+                                      End Sub)
+            main.MenuItem8.PerformClick()
+            Assert.Equal({"A,Alice,alice@example.com", "B,Bob,bob@example.com"}, File.ReadAllLines(MyAddressFile))
+            Assert.Equal({"alice@example.com", "bob@example.com"}, Addresses(main.lvKoho))
+            user.Answer(Of frmAddress)(Sub(a)
+                                          Grid(a).Rows.Add("C", "Carl", "carl@example.com")
+                                          a.btnCancel.PerformClick()
+                                      End Sub)
+            main.MenuItem8.PerformClick()
+            Assert.Equal(2, File.ReadAllLines(MyAddressFile).Length)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub EditorSaveAsAndOpenRecordTheFile()
+        Using main As frmMain = StartMain("A,Alice,alice@example.com"), user As New User
+            Dim copy As String = Path.Combine(MyDataFolder, "copy.csv")
+            Dim other As String = Path.Combine(MyDataFolder, "other.csv")
+            File.WriteAllLines(other, {"O,Oscar,oscar@example.com"})
+            Dim opened As String() = Nothing, iniAfterSaveAs As String() = Nothing
+            user.Answer(Of frmAddress)(Sub(a)
+                                          user.ChooseFile(a.SaveFileDialog1, copy)
+                                          a.MenuItem4.PerformClick()
+                                          iniAfterSaveAs = IniLines()
+                                          user.ChooseFile(a.OpenFileDialog1, other)
+                                          a.MenuItem2.PerformClick()
+                                          opened = Grid(a).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(1))).ToArray()
+                                          a.btnCancel.PerformClick()
+                                      End Sub)
+            main.MenuItem8.PerformClick()
+            Assert.Equal({"A,Alice,alice@example.com"}, File.ReadAllLines(copy))
+            Assert.Contains("AddressList:" & copy, iniAfterSaveAs)
+            Assert.Equal({"Oscar"}, opened)
+            Assert.Contains("AddressList:" & other, IniLines())
+            Assert.Equal({"oscar@example.com"}, Addresses(main.lvKoho))
+        End Using
+    End Sub
+
+    <Fact>
+    Sub EditorOnMissingFileShowsMessageAndEmptyGrid()
+        Using main As frmMain = StartMain("A,Alice,alice@example.com"), user As New User
+            File.Delete(MyAddressFile)
+            Dim rows As Integer = -1
+            user.Answer(Of frmAddress)(Sub(a)
+                                          rows = Grid(a).Rows.Count
+                                          a.btnCancel.PerformClick()
+                                      End Sub)
+            main.MenuItem8.PerformClick()
+            Assert.Equal(0, rows)
+            Assert.StartsWith("ファイルが見つかりません。", user.Messages(0))
+        End Using
+    End Sub
+
+End Class
