@@ -45,6 +45,28 @@ Friend Module Harness
         Return main
     End Function
 
+    ''' <summary>Where stubs/mailservers.sh keeps the stored mail and the servers' logs.</summary>
+    ReadOnly MailStubDir As String = If(Environment.GetEnvironmentVariable("MAIL_STUB_DIR"), "/tmp/seltario-mail")
+
+    ''' <summary>Empties the SMTP stand-in's mail folder.</summary>
+    Sub ClearMail()
+        For Each eml As String In Directory.GetFiles(Path.Combine(MailStubDir, "mail"))
+            File.Delete(eml)
+        Next
+    End Sub
+
+    ''' <summary>The messages that the SMTP stand-in stored, in arrival order.</summary>
+    Function Received() As MimeKit.MimeMessage()
+        Return Directory.GetFiles(Path.Combine(MailStubDir, "mail")).OrderBy(Function(f) f).Select(Function(f) MimeKit.MimeMessage.Load(f)).ToArray()
+    End Function
+
+    ''' <summary>The lines that a server's log (smtp.log, dovecot/dovecot.log) gets while the action runs.</summary>
+    Function LogLinesDuring(log As String, action As Action) As String()
+        Dim before As Integer = File.ReadAllLines(Path.Combine(MailStubDir, log)).Length
+        action()
+        Return File.ReadAllLines(Path.Combine(MailStubDir, log)).Skip(before).ToArray()
+    End Function
+
     ''' <summary>The rows of the address book editor's grid.</summary>
     Function Grid(editor As frmAddress) As DataTable
         Return CType(editor.DataGrid1.DataSource, DataSet).Tables("AddressTable")
