@@ -565,14 +565,14 @@ Public Class frmMain
                 If Not splitData(0) = "" Then
                     Select Case splitData(0)
                         Case "[TITLE]"
-                            ReadTitle = splitData(1)
+                            ReadTitle = Mid(ReadData, 9)
                         Case "[LIST]"
                             ' "[LIST] " is seven characters, so the rest of the line is kept
                             ' whole. That rest is a tab-separated group, name and address, split
                             ' again in the send loop.
                             lstSchTaisho.Items.Add(ReadData.Substring(7, ReadData.Length - 7))
                         Case "[BODY]"
-                            ReadBody = ReadBody & splitData(1) & vbCrLf
+                            ReadBody = ReadBody & Mid(ReadData, 8) & vbCrLf
                     End Select
                 End If
 

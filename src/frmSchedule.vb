@@ -286,7 +286,7 @@ Public Class frmSchedule
         FileOpen(SCount, SettingFileName, OpenMode.Output)
         sBuf = "[TITLE] " & txtTitle.Text
         PrintLine(SCount, sBuf)
-        sBufArray = Split(txtBody.Text, vbCrLf)
+        sBufArray = txtBody.Lines
         For Each sBuf In sBufArray
             sBuf = "[BODY] " & sBuf
             PrintLine(SCount, sBuf)
