@@ -27,8 +27,8 @@ Public Class frmSchIndex
     End Sub
 
     ''' <summary>
-    ''' The list is reread on every activation so changes saved from the frmSchedule dialog appear
-    ''' on return.
+    ''' The list is reread on every activation, and when the frmSchedule dialog closes, since under
+    ''' Mono the return to this form does not always activate it again.
     ''' </summary>
     Private Sub frmSchIndex_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
 
@@ -83,6 +83,7 @@ Public Class frmSchIndex
         SchCurIdx = 0
 
         frmSc.ShowDialog()
+        Call frmSchIndex_Activated(Me, e)
 
     End Sub
 
@@ -98,6 +99,7 @@ Public Class frmSchIndex
         frmSc = New frmSchedule
 
         frmSc.ShowDialog()
+        Call frmSchIndex_Activated(Me, EventArgs.Empty)
 
         btnUpd.Enabled = False
         btnDel.Enabled = False
