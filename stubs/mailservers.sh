@@ -9,6 +9,7 @@ here=$(cd "$(dirname "$0")" && pwd)
 dir=${MAIL_STUB_DIR:-/tmp/seltario-mail}
 case "${1:-}" in
 start)
+  "$0" stop
   mkdir -p "$dir/mail" "$dir/dovecot/run" "$dir/dovecot/state" "$dir/dovecot/home"
   chown -R dovecot:dovecot "$dir/dovecot/home"
   sed "s|@DIR@|$dir|g" "$here/dovecot.conf" > "$dir/dovecot/dovecot.conf"
@@ -22,7 +23,9 @@ start)
 stop)
   [ -f "$dir/smtp.pid" ] && kill "$(cat "$dir/smtp.pid")" 2>/dev/null || true
   rm -f "$dir/smtp.pid"
-  [ -f "$dir/dovecot/dovecot.conf" ] && dovecot -c "$dir/dovecot/dovecot.conf" stop 2>/dev/null || true ;;
+  # dovecot's own "stop" waits for the master to vanish, and here no one reaps it: wait for its pid file.
+  [ -f "$dir/dovecot/run/master.pid" ] && kill "$(cat "$dir/dovecot/run/master.pid")" 2>/dev/null || true
+  for _ in $(seq 50); do [ -f "$dir/dovecot/run/master.pid" ] || break; sleep 0.2; done ;;
 *)
   echo "usage: $0 start|stop" >&2; exit 2 ;;
 esac

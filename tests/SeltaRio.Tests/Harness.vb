@@ -8,12 +8,14 @@ Imports System.Reflection
 ''' </summary>
 Friend Module Harness
 
-    ''' <summary>Points MyDataFolder and the send log at a new empty folder.</summary>
+    ''' <summary>Points MyDataFolder and the send log at a new empty folder, with no schedule loaded.</summary>
     Function NewDataFolder() As String
         Dim dir As String = Path.Combine(Path.GetTempPath(), "seltario-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
         MyDataFolder = dir
         MyMailSendLog = dir & "\sendlog.log"
+        ' As at a new start: ReadSchedule keeps the old count when there is no SchIdx.dat.
+        SchCount = 0
         Return dir
     End Function
 
@@ -44,6 +46,15 @@ Friend Module Harness
         main.Show()
         Return main
     End Function
+
+    ''' <summary>Lets the window work until the condition holds or the time is up.</summary>
+    Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 10)
+        Dim watch As Stopwatch = Stopwatch.StartNew()
+        While Not condition() AndAlso watch.Elapsed.TotalSeconds < seconds
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
 
     ''' <summary>Where stubs/mailservers.sh keeps the stored mail and the servers' logs.</summary>
     ReadOnly MailStubDir As String = If(Environment.GetEnvironmentVariable("MAIL_STUB_DIR"), "/tmp/seltario-mail")
