@@ -1,10 +1,6 @@
 ''' <summary>Jobs 3 and 4: the main window's ファイル menu and the address book editor.</summary>
 Public Class AddressFileTests
 
-    Private Shared Function IniLines() As String()
-        Return File.ReadAllLines(Path.Combine(MyDataFolder, "mailsender.ini"))
-    End Function
-
     <Fact>
     Sub OpenListsAnotherFileRecordsItAndAsksBeforeClearingRecipients()
         Using main As frmMain = StartMain("A,Alice,alice@example.com"), user As New User(DialogResult.No, DialogResult.Yes)
@@ -18,7 +14,7 @@ Public Class AddressFileTests
             Assert.Equal(2, user.Messages.Count)
             Assert.Equal({"oscar@example.com"}, Addresses(main.lvKoho))
             Assert.Empty(main.lvTaisho.Items)
-            Assert.Contains("AddressList:" & other, IniLines())
+            Assert.Contains("AddressList:" & other, DataLines("mailsender.ini"))
             File.AppendAllLines(other, {"P,Pat,pat@example.com"})
             main.MenuItem7.PerformClick()
             Assert.Equal({"oscar@example.com", "pat@example.com"}, Addresses(main.lvKoho))
@@ -39,7 +35,7 @@ Public Class AddressFileTests
             main.MenuItem2.PerformClick()
             Assert.Equal(0, rowsAtStart)
             Assert.Equal({"N,Nana,nana@example.com"}, File.ReadAllLines(named))
-            Assert.Contains("AddressList:" & named, IniLines())
+            Assert.Contains("AddressList:" & named, DataLines("mailsender.ini"))
             Assert.Equal({"nana@example.com"}, Addresses(main.lvKoho))
         End Using
     End Sub
@@ -73,7 +69,7 @@ Public Class AddressFileTests
             user.Answer(Of frmAddress)(Sub(a)
                                           user.ChooseFile(a.SaveFileDialog1, copy)
                                           a.MenuItem4.PerformClick()
-                                          iniAfterSaveAs = IniLines()
+                                          iniAfterSaveAs = DataLines("mailsender.ini")
                                           user.ChooseFile(a.OpenFileDialog1, other)
                                           a.MenuItem2.PerformClick()
                                           opened = Grid(a).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(1))).ToArray()
@@ -83,7 +79,7 @@ Public Class AddressFileTests
             Assert.Equal({"A,Alice,alice@example.com"}, File.ReadAllLines(copy))
             Assert.Contains("AddressList:" & copy, iniAfterSaveAs)
             Assert.Equal({"Oscar"}, opened)
-            Assert.Contains("AddressList:" & other, IniLines())
+            Assert.Contains("AddressList:" & other, DataLines("mailsender.ini"))
             Assert.Equal({"oscar@example.com"}, Addresses(main.lvKoho))
         End Using
     End Sub

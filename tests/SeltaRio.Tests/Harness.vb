@@ -47,6 +47,11 @@ Friend Module Harness
         Return main
     End Function
 
+    ''' <summary>The lines of a file in the data folder.</summary>
+    Function DataLines(name As String) As String()
+        Return File.ReadAllLines(Path.Combine(MyDataFolder, name))
+    End Function
+
     ''' <summary>Lets the window work until the condition holds or the time is up.</summary>
     Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 10)
         Dim watch As Stopwatch = Stopwatch.StartNew()

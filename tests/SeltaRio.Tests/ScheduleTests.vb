@@ -1,10 +1,6 @@
 ''' <summary>Jobs 8 and 9: schedules in frmSchIndex and frmSchedule, and their sending by frmMain's timer.</summary>
 Public Class ScheduleTests
 
-    Private Shared Function DataLines(name As String) As String()
-        Return File.ReadAllLines(Path.Combine(MyDataFolder, name))
-    End Function
-
     Private Shared Function Tabbed(ParamArray fields() As Object) As String
         Return String.Join(vbTab, fields)
     End Function
