@@ -97,8 +97,9 @@ End Module
 
 ''' <summary>
 ''' Answers each modal window once, as it opens: a MessageBox with the next of the given results (OK
-''' when none is left), keeping its text in Messages; any other form with the handler given for its
-''' type, closing the form when the handler fails (Dispose throws that failure); any other with Cancel.
+''' when none is left), keeping its text in Messages; any other form, once it is the active window, with
+''' the handler given for its type, closing the form when the handler fails (Dispose throws that
+''' failure); any other with Cancel.
 ''' </summary>
 Friend Class User
     Implements IDisposable
@@ -134,7 +135,11 @@ Friend Class User
 
     Private Sub tmr_Tick(sender As Object, e As EventArgs) Handles tmr.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If Not f.Modal OrElse Not seen.Add(f) Then Continue For
+            If Not f.Modal OrElse seen.Contains(f) Then Continue For
+            ' Mono's Form.Close does nothing while another modal form is the active window, so a handler
+            ' waits until the window manager has activated its form.
+            If handlers.ContainsKey(f.GetType()) AndAlso Form.ActiveForm IsNot f Then Continue For
+            seen.Add(f)
             If f.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(f.GetType().GetProperty("UIAMessage", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = If(results.Count > 0, results.Dequeue(), DialogResult.OK)

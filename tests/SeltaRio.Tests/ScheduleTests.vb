@@ -63,7 +63,7 @@ Public Class ScheduleTests
                                            s.btnGoProc.PerformClick()
                                        End Sub)
             user.Answer(Of frmSchIndex)(Sub(i)
-                                           WaitFor(Function() i.lstSchedule.Items.Count = 1 AndAlso CStr(i.lstSchedule.Items(0)).Contains("Plan"))
+                                           WaitFor(Function() i.lstSchedule.Items.Count = 1 AndAlso CStr(i.lstSchedule.Items(0)).Contains("Sent"))
                                            shownFuture = i.lstSchedule.Items.Cast(Of String)().ToArray()
                                            i.ckPast.Checked = False
                                            shownAll = i.lstSchedule.Items.Count
