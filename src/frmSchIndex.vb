@@ -12,6 +12,10 @@ Public Class frmSchIndex
 
         Dim tmp() As String
 
+        ' After a double-click, Mono raises this for the click's mouse-up once the dialog has closed
+        ' and the list has been reread, with nothing selected.
+        If lstSchedule.SelectedIndex < 0 Then Exit Sub
+
         ' lstSchIdx is a hidden list parallel to lstSchedule. Both are Sorted, so this relies on
         ' both orderings matching to map a visible row to its schedule.
         lstSchIdx.SelectedIndex = lstSchedule.SelectedIndex
