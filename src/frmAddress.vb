@@ -93,9 +93,9 @@ Public Class frmAddress
                 ' Fields are split on every comma with no quoting. For example, "A,B,C" gives
                 ' three fields, and a value containing a comma shifts the fields after it.
                 strEA = Split(objRec, ",")
-                ' A blank line splits into one empty field, so blank lines and lines with an empty
-                ' category are skipped.
-                If strEA(0).Length > 0 Then
+                ' A blank line splits into one empty field, so blank lines, lines with fewer than
+                ' three fields and lines with an empty category are skipped.
+                If UBound(strEA) >= 2 AndAlso strEA(0).Length > 0 Then
                     'データソースに値を格納
                     myDataRow = myDataTable.NewRow()
                     myDataRow.Item("[BUNRUI]") = strEA(0)
@@ -107,6 +107,7 @@ Public Class frmAddress
 
             FileClose(objFN)
         Catch err2
+            FileClose(objFN)
             ' Any read error lands here. The "[新規作成]" path becomes untitled, while any other path
             ' keeps its name and the table stays empty.
             If MyAddressFile = "[新規作成]" Then

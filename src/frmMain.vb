@@ -107,9 +107,8 @@ Public Class frmMain
                 sWkBuff = LineInput(fno)
                 splitData = Split(sWkBuff, ",", -1, CompareMethod.Binary)
                 ' A line needs group, name and address, all non-empty; fields after the third are
-                ' ignored. A line with fewer than two commas raises here and lands in the catch
-                ' below, so reading stops at that line.
-                If splitData(0).Length > 0 And splitData(1).Length > 0 And splitData(2).Length > 0 Then
+                ' ignored, and a line with fewer than three fields is skipped.
+                If UBound(splitData) >= 2 AndAlso splitData(0).Length > 0 AndAlso splitData(1).Length > 0 AndAlso splitData(2).Length > 0 Then
                     ' InStr is 1-based, so "> 1" requires at least one character before "@". The
                     ' address also may not end in "@".
                     If (InStr(splitData(2), "@") > 1) And (Not splitData(2).Substring(splitData(2).Length - 1, 1) = "@") Then
@@ -128,8 +127,8 @@ Public Class frmMain
 
             strWk = "アドレスファイルが見つかりません。" & vbCrLf & _
                     "既存のファイルを開くか、新規作成メニューからリストを作成しアドレスを保存してください。"
-            ' Any read error, including a malformed line, shows this message and returns before
-            ' IchiranCount runs. Items read before the error stay in the list.
+            ' Any read error shows this message and returns before IchiranCount runs. Items read
+            ' before the error stay in the list.
             MessageBox.Show(strWk, MyAppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
 

@@ -42,20 +42,21 @@ Public Class AddressFileTests
 
     <Fact>
     Sub EditorWritesTypedRowsOnSaveAndNothingOnCancel()
-        Using main As frmMain = StartMain("A,Alice,alice@example.com"), user As New User
+        Using main As frmMain = StartMain("A,Alice,alice@example.com", "no fields", "Z,Zoe,zoe@example.com"), user As New User
             user.Answer(Of frmAddress)(Sub(a)
                                           Grid(a).Rows.Add("B", "Bob", "bob@example.com")
                                           a.btnSave.PerformClick()
                                       End Sub)
             main.MenuItem8.PerformClick()
-            Assert.Equal({"A,Alice,alice@example.com", "B,Bob,bob@example.com"}, File.ReadAllLines(MyAddressFile))
-            Assert.Equal({"alice@example.com", "bob@example.com"}, Addresses(main.lvKoho))
+            Assert.Empty(user.Messages)
+            Assert.Equal({"A,Alice,alice@example.com", "Z,Zoe,zoe@example.com", "B,Bob,bob@example.com"}, File.ReadAllLines(MyAddressFile))
+            Assert.Equal({"alice@example.com", "zoe@example.com", "bob@example.com"}, Addresses(main.lvKoho))
             user.Answer(Of frmAddress)(Sub(a)
                                           Grid(a).Rows.Add("C", "Carl", "carl@example.com")
                                           a.btnCancel.PerformClick()
                                       End Sub)
             main.MenuItem8.PerformClick()
-            Assert.Equal(2, File.ReadAllLines(MyAddressFile).Length)
+            Assert.Equal(3, File.ReadAllLines(MyAddressFile).Length)
         End Using
     End Sub
 

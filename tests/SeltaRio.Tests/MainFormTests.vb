@@ -36,10 +36,10 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
-    Sub AddressLineWithTooFewFieldsEndsReadingWithMessage()
-        Using user As New User, main As frmMain = StartMain("A,Alice,alice@example.com", "no fields", "E,Eve,eve@example.com")
-            Assert.Equal({"alice@example.com"}, Addresses(main.lvKoho))
-            Assert.StartsWith("アドレスファイルが見つかりません。", Assert.Single(user.Messages))
+    Sub AddressLinesWithTooFewFieldsAreSkipped()
+        Using user As New User, main As frmMain = StartMain("A,Alice,alice@example.com", "no fields", "", "G,Gil", "E,Eve,eve@example.com")
+            Assert.Equal({"alice@example.com", "eve@example.com"}, Addresses(main.lvKoho))
+            Assert.Empty(user.Messages)
         End Using
     End Sub
 
