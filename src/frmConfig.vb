@@ -21,9 +21,8 @@ Public Class frmConfig
 
         MySmtpServer = Trim(txtSMTP.Text)
         Try
-            ' Val returns 0 for non-numeric text instead of throwing, so the fallback to 25 is
-            ' reached only when CInt overflows, e.g. "99999999999".
-            MySmtpPort = CInt(Val(txtSmtpPort.Text))
+            ' CInt throws on empty or non-numeric text, so such a port falls back to 25.
+            MySmtpPort = CInt(txtSmtpPort.Text)
         Catch ex As Exception
             MySmtpPort = 25
         End Try
@@ -48,9 +47,8 @@ Public Class frmConfig
         MyPopServer = txtPopServer.Text
         MyPopUser = txtPopUser.Text
         MyPopPwd = txtPopPwd.Text
-        ' Empty or non-numeric text makes CLng throw here. The fields above are already assigned,
-        ' but WriteConfig is not reached.
-        MySleepTime = CLng(txtSleepTime.Text)
+        ' Val gives 0 for empty or non-numeric text, so such a field means no pause.
+        MySleepTime = CLng(Val(txtSleepTime.Text))
 
         MyKaijoKey = txtKaijoKey.Text
         If MyKaijoKey = KaijoKey Then

@@ -189,9 +189,8 @@ Module mdlCommon
 
                 ElseIf wk = "SMTPPORT" Then
                     Try
-                        ' Val stops at the first non-numeric character, so "587x" gives 587 and
-                        ' "abc" gives 0. Only an overflow reaches the Catch and falls back to 25.
-                        MySmtpPort = CInt(Val(tmp(1)))
+                        ' An empty or non-numeric port makes CInt throw and falls back to 25.
+                        MySmtpPort = CInt(tmp(1))
                     Catch ex As Exception
                         MySmtpPort = 25
                     End Try

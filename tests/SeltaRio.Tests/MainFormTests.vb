@@ -73,6 +73,16 @@ Public Class MainFormTests
                      {MyFromAddress, MyFromName, MyBunrui, MySmtpServer, CStr(MySmtpPort), CStr(MySmtpCertKbn), MySmtpCertID,
                       MySmtpCertPwd, CStr(MyPopLogin), MyPopServer, MyPopUser, MyPopPwd, CStr(MySleepTime)})
         Assert.True(RiyoSeigen)
+        Using main As New frmMain, user As New User
+            main.Show()
+            user.Answer(Of frmConfig)(Sub(c)
+                                         c.txtSmtpPort.Text = "abc"
+                                         c.txtSleepTime.Text = ""
+                                         c.btnSave.PerformClick()
+                                     End Sub)
+            main.MenuItem19.PerformClick()
+        End Using
+        Assert.Equal({"SmtpPort   :25", "SleepTime  :0"}, DataLines("mailsender.ini").Where(Function(l) l.StartsWith("SmtpPort") OrElse l.StartsWith("SleepTime")))
     End Sub
 
     <Fact>
