@@ -106,7 +106,7 @@ Partial Class frmAddress
         '
         'frmAddress
         '
-        Me.AcceptButton = Me.btnCancel
+        Me.AcceptButton = Me.btnSave
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 12)
         Me.CancelButton = Me.btnCancel
         Me.ClientSize = New System.Drawing.Size(440, 270)

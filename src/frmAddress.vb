@@ -142,16 +142,16 @@ Public Class frmAddress
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
 
         ' With no file, Save As is shown. If it is cancelled, the old path is restored and the
-        ' form still closes without writing.
+        ' form still closes without writing. If writing fails, the form stays open.
         If MyAddressFile = "" Then
-            Call NewNameSave()
+            If Not NewNameSave() And MyAddressFile <> "" Then Exit Sub
 
             If MyAddressFile = "" Then
                 'まだ空ならファイル名を元に戻す
                 MyAddressFile = OldAddressList
             End If
         Else
-            Call SaveAddress()
+            If Not SaveAddress() Then Exit Sub
         End If
 
         Me.Close()
@@ -188,7 +188,10 @@ Public Class frmAddress
     End Sub
 
     '=====================================================
-    Private Sub NewNameSave()
+    ''' <summary>
+    ''' True when the list was written under the chosen name.
+    ''' </summary>
+    Private Function NewNameSave() As Boolean
         Dim result As DialogResult
 
         'ダイアログを表示する
@@ -201,7 +204,7 @@ Public Class frmAddress
             Call ChangeTitle()
 
             '保存処理
-            Call SaveAddress()
+            NewNameSave = SaveAddress()
             ' WriteConfig runs after the save so the settings record the newly chosen file.
             Call WriteConfig()
         Else
@@ -210,11 +213,15 @@ Public Class frmAddress
                 MessageBoxButtons.OK, _
                 MessageBoxIcon.Stop _
             )
+            NewNameSave = False
         End If
-    End Sub
+    End Function
 
     '=====================================================
-    Private Sub SaveAddress()
+    ''' <summary>
+    ''' False when the file could not be written; the error is shown.
+    ''' </summary>
+    Private Function SaveAddress() As Boolean
         Dim objFN As Integer        'ファイルハンドラ
         Dim objRec As String        '１レコードの内容
         Dim i As Integer
@@ -232,11 +239,13 @@ Public Class frmAddress
             Next
 
             FileClose(objFN)
+            Return True
         Catch err As System.Exception
-            ' Errors are shown and swallowed, so callers carry on as if the save succeeded.
+            FileClose(objFN)
             MsgBox(err.Message)
+            Return False
         End Try
-    End Sub
+    End Function
 
     '=====================================================
     Private Sub ChangeTitle()

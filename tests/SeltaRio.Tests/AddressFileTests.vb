@@ -86,17 +86,25 @@ Public Class AddressFileTests
     End Sub
 
     <Fact>
-    Sub EditorOnMissingFileShowsMessageAndEmptyGrid()
+    Sub EditorOnMissingFileShowsMessageAndEmptyGridAndStaysOpenWhenSavingFails()
         Using main As frmMain = StartMain("A,Alice,alice@example.com"), user As New User
             File.Delete(MyAddressFile)
-            Dim rows As Integer = -1
+            Dim rows As Integer = -1, openAfterFailedSave As Boolean
             user.Answer(Of frmAddress)(Sub(a)
                                           rows = Grid(a).Rows.Count
-                                          a.btnCancel.PerformClick()
+                                          Grid(a).Rows.Add("B", "Bob", "bob@example.com")
+                                          Directory.CreateDirectory(MyAddressFile)
+                                          a.btnSave.PerformClick()
+                                          openAfterFailedSave = a.Visible
+                                          Directory.Delete(MyAddressFile)
+                                          a.btnSave.PerformClick()
                                       End Sub)
             main.MenuItem8.PerformClick()
             Assert.Equal(0, rows)
             Assert.StartsWith("ファイルが見つかりません。", user.Messages(0))
+            Assert.Equal(2, user.Messages.Count)
+            Assert.True(openAfterFailedSave)
+            Assert.Equal({"B,Bob,bob@example.com"}, File.ReadAllLines(MyAddressFile))
         End Using
     End Sub
 
