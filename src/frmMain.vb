@@ -267,7 +267,7 @@ Public Class frmMain
 
     Private Sub MenuItem12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem12.Click
 
-        SubCheckSend()
+        btnCheckSend_Click_1(sender, e)
 
     End Sub
 
@@ -416,12 +416,16 @@ Public Class frmMain
                 MyAppName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
 
+        ' Busy from here, since the log stays open while the question is shown.
+        NowBusy = True
         Try
             fno = FreeFile()
             FileOpen(fno, MyMailSendLog, OpenMode.Append)
             ret = MessageBox.Show(count & "人に送信します。よろしいですか？", MyAppName, MessageBoxButtons.OKCancel)
         Catch ex As Exception
             MessageBox.Show(ex.Message, MyAppName)
+            NowBusy = False
+            Exit Sub
         End Try
 
         If ret = DialogResult.OK Then
@@ -470,7 +474,6 @@ Public Class frmMain
                 MailSender.Attachments.Clear()
 
                 MailSender.From = New MailAddress(MyFromAddress, MyFromName)
-                MailSender.To.Add(New MailAddress(SelectUser(2), SelectUser(1)))
                 MailSender.Subject = msgTitle
                 MailSender.Body = msgBody
                 If Not (txtAtachment.Text = "") And (Not (Dir(txtAtachment.Text) = "")) Then
@@ -481,9 +484,11 @@ Public Class frmMain
                     Sleep(MySleepTime)
                 End If
 
-                ' A failed send is only counted, not logged. The log therefore lists successful
-                ' addresses alone, and SendCount plus MiSendCount equals count.
+                ' A failed send, or an address that MailAddress cannot parse, is only counted, not
+                ' logged. The log therefore lists successful addresses alone, and SendCount plus
+                ' MiSendCount equals count.
                 Try
+                    MailSender.To.Add(New MailAddress(SelectUser(2), SelectUser(1)))
                     MailObj.Send(MailSender)
                     PrintLine(fno, " SEND  > " & SelectUser(2))
                     SendCount = SendCount + 1
@@ -504,6 +509,7 @@ Public Class frmMain
 
         PrintLine(fno, Now & " ----- Mail Send Finish -----" & vbCrLf)
         FileClose(fno)
+        NowBusy = False
 
     End Sub
 
@@ -614,13 +620,13 @@ Public Class frmMain
                 MailSender.To.Clear()
                 MailSender.Attachments.Clear()
                 MailSender.From = New MailAddress(MyFromAddress, MyFromName)
-                MailSender.To.Add(New MailAddress(splitData(2), splitData(1)))
                 MailSender.Subject = msgTitle
                 MailSender.Body = msgBody
 
                 If MySleepTime <> 0 Then Sleep(MySleepTime)
 
                 Try
+                    MailSender.To.Add(New MailAddress(splitData(2), splitData(1)))
                     MailObj.Send(MailSender)
                     PrintLine(fno, " SEND  > " & splitData(2))
                     SendCount = SendCount + 1
@@ -675,7 +681,7 @@ Public Class frmMain
 
     Private Sub MenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem13.Click
 
-        SubSendMail()
+        btnSendMail_Click_1(sender, e)
 
     End Sub
 
@@ -844,7 +850,8 @@ Public Class frmMain
     End Sub
 
     Private Sub tmrSchedule_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrSchedule.Tick
-        If SchAriFlg = False Then Exit Sub
+        ' While a send runs (its Sleep pumps messages), a due schedule waits for the next tick.
+        If SchAriFlg = False Or NowBusy Then Exit Sub
         Dim i As Integer
         For i = 1 To SchCount
             ' Only status 0 entries are picked up, and only when the minute matches exactly. Since

@@ -96,7 +96,8 @@ Public Class ScheduleTests
         ClearMail()
         File.WriteAllLines(Path.Combine(MyDataFolder, "SchIdx.dat"), {Tabbed(1, 0, 2, due, "Sched for [SIMEI] today"), Tabbed(2, 0, 21, due, "Many")})
         File.WriteAllLines(Path.Combine(MyDataFolder, "1.dat"), {"[TITLE] Sched for [SIMEI] today", "[BODY] Line one has words", "[BODY] second line [MAILADDRESS]",
-                                                                   "[LIST] " & Tabbed("A", "Alice", "alice@example.com"), "[LIST] " & Tabbed("B", "Bob", "bob@example.com")})
+                                                                   "[LIST] " & Tabbed("A", "Alice", "alice@example.com"), "[LIST] " & Tabbed("X", "Xavier", "xavier@@example.com"),
+                                                                   "[LIST] " & Tabbed("B", "Bob", "bob@example.com")})
         File.WriteAllLines(Path.Combine(MyDataFolder, "2.dat"), {"[TITLE] Many", "[BODY] Hello"}.Concat(
                            Enumerable.Range(1, 21).Select(Function(n) "[LIST] " & Tabbed("G", "User" & n, "user" & n & "@example.com"))))
         Using main As New frmMain

@@ -92,7 +92,7 @@ Public Class SendTests
     End Sub
 
     <Fact>
-    Sub MergeSendRefusesWithoutRecipientsAndPastTheLimit()
+    Sub MergeSendRefusesWithoutRecipientsPastTheLimitWhileBusyAndWithoutLog()
         Dim many As String() = Enumerable.Range(1, 21).Select(Function(i) "G,User" & i & ",user" & i & "@example.com").ToArray()
         Using main As frmMain = StartWithMessage(many), user As New User
             main.MenuItem13.PerformClick()
@@ -101,17 +101,33 @@ Public Class SendTests
             Assert.Equal("対象者を選択してください。", user.Messages(0))
             Assert.StartsWith("使用制限中です。", user.Messages(1))
             Assert.Equal(2, user.Messages.Count)
+            main.lvTaisho.Items(0).Selected = True
+            main.btnSelectKoho.PerformClick()
+            NowBusy = True
+            Try
+                main.MenuItem13.PerformClick()
+                main.MenuItem12.PerformClick()
+            Finally
+                NowBusy = False
+            End Try
+            Assert.Equal({"現在メール送信中です。しばらくしてから再実行願います。", "現在メール送信中です。しばらくしてから再実行願います。"}, user.Messages.Skip(2))
+            Directory.CreateDirectory(MyMailSendLog)
+            main.btnSendMail.PerformClick()
+            Assert.Equal(5, user.Messages.Count)
+            Assert.True(main.Enabled)
         End Using
         Assert.Empty(Received())
     End Sub
 
     <Fact>
-    Sub MergeSendWarnsOfMissingAttachmentAndSendsWithout()
-        Using main As frmMain = StartWithMessage("A,Alice,alice@example.com"), user As New User
+    Sub MergeSendWarnsOfMissingAttachmentAndSendsWithoutAndPastABadAddress()
+        Using main As frmMain = StartWithMessage("X,Xavier,xavier@@example.com", "A,Alice,alice@example.com"), user As New User
             main.txtAtachment.Text = Path.Combine(MyDataFolder, "missing.txt")
             main.btnAllTaisho.PerformClick()
             main.btnSendMail.PerformClick()
             Assert.StartsWith("添付に指定したファイルが見つかりません。", user.Messages(0))
+            Assert.StartsWith("1件を送信しました。" & vbCrLf & "1件が送信できませんでした。", user.Messages(2))
+            Assert.True(main.Enabled)
         End Using
         Assert.Empty(Assert.Single(Received()).Attachments)
     End Sub
