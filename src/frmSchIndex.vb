@@ -16,14 +16,14 @@ Public Class frmSchIndex
         ' and the list has been reread, with nothing selected.
         If lstSchedule.SelectedIndex < 0 Then Exit Sub
 
-        ' lstSchIdx is a hidden list parallel to lstSchedule. Both are Sorted, so this relies on
-        ' both orderings matching to map a visible row to its schedule.
+        ' lstSchIdx is a hidden list parallel to lstSchedule. Both are Sorted, and each hidden item
+        ' starts with its visible row's text, so both orderings match.
         lstSchIdx.SelectedIndex = lstSchedule.SelectedIndex
 
-        ' Hidden items are "date,SchNo", so the second field is the schedule number.
+        ' Hidden items are "row,SchNo", so the last field is the schedule number.
         tmp = Split(CStr(lstSchIdx.Items(lstSchIdx.SelectedIndex)), ",")
 
-        SchCurIdx = CInt(tmp(1))
+        SchCurIdx = CInt(tmp(UBound(tmp)))
 
         btnUpd.Enabled = True
         btnDel.Enabled = True
@@ -68,11 +68,12 @@ Public Class frmSchIndex
 
             If setF = True Then
                 lstSchedule.Items.Add(wk)
-                lstSchIdx.Items.Add(CStr(SchDateTime(i) & "," & SchNo(i)))
-                ' Only listed entries can raise SchMaxIdx, and it is never lowered here.
-                If SchNo(i) >= SchMaxIdx Then
-                    SchMaxIdx = SchNo(i)
-                End If
+                lstSchIdx.Items.Add(wk & "," & SchNo(i))
+            End If
+            ' Hidden past entries raise SchMaxIdx too, so a new schedule never takes their number.
+            ' It is never lowered here.
+            If SchNo(i) >= SchMaxIdx Then
+                SchMaxIdx = SchNo(i)
             End If
         Next i
 

@@ -125,7 +125,7 @@ Public Class frmSchedule
             Do Until EOF(SCount)
                 MyBuf = LineInput(SCount)
                 AddItem = Split(MyBuf, ",")
-                If AddItem(0).Length > 0 And AddItem(1).Length > 0 And AddItem(2).Length > 0 Then
+                If UBound(AddItem) >= 2 AndAlso AddItem(0).Length > 0 AndAlso AddItem(1).Length > 0 AndAlso AddItem(2).Length > 0 Then
                     If InStr(AddItem(2), "@") > 1 And Not AddItem(2).Substring(AddItem(2).Length - 1, 1) = "@" Then
                         AddressString = AddItem(0) & vbTab & AddItem(1) & vbTab & AddItem(2)
                         Boering = True
@@ -187,6 +187,7 @@ Public Class frmSchedule
         If SchCurIdx = 0 Then
             '新規登録の場合
             txtHour.Text = DatePart(DateInterval.Hour, DateAdd(DateInterval.Hour, 1, Now()))
+            dtpDate.Value = DateAdd(DateInterval.Hour, 1, Now())
             txtMinute.Text = "00"
             Call ReadAddress()
 
@@ -230,6 +231,8 @@ Public Class frmSchedule
                     End If
                 Loop
                 FileClose(SCount)
+                ' The line break after the last body line is not part of the body.
+                If txtBody.Text.EndsWith(vbCrLf) Then txtBody.Text = txtBody.Text.Substring(0, txtBody.Text.Length - 2)
             Catch ex As Exception
 
             End Try
@@ -300,12 +303,12 @@ Public Class frmSchedule
         If SchCurIdx = 0 Then
             SCount = FreeFile()
             FileOpen(SCount, MyDataFolder & "\SchIdx.dat", OpenMode.Append)
-            sBuf = Trim(SchMaxIdx + 1) & vbTab & "0" & vbTab & lvTaisho.Items.Count & vbTab & CStr(dtpDate.Value).Substring(0, 10) & " " & txtHour.Text & ":" & txtMinute.Text & ":00" & vbTab & txtTitle.Text
+            sBuf = Trim(SchMaxIdx + 1) & vbTab & "0" & vbTab & lvTaisho.Items.Count & vbTab & Format(dtpDate.Value, "yyyy/MM/dd") & " " & txtHour.Text & ":" & txtMinute.Text & ":00" & vbTab & txtTitle.Text
             PrintLine(SCount, sBuf)
             FileClose(SCount)
         Else
             SchTitle(SchIdx) = txtTitle.Text
-            SchDateTime(SchIdx) = CStr(dtpDate.Value).Substring(0, 10) & " " & txtHour.Text & ":" & txtMinute.Text & ":00"
+            SchDateTime(SchIdx) = Format(dtpDate.Value, "yyyy/MM/dd") & " " & txtHour.Text & ":" & txtMinute.Text & ":00"
             SchMailCount(SchIdx) = lvTaisho.Items.Count
             SaveSchedule()
         End If

@@ -16,6 +16,7 @@ Friend Module Harness
         MyMailSendLog = dir & "\sendlog.log"
         ' As at a new start: ReadSchedule keeps the old count when there is no SchIdx.dat.
         SchCount = 0
+        SchMaxIdx = 0
         Return dir
     End Function
 

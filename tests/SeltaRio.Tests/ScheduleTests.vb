@@ -7,7 +7,10 @@ Public Class ScheduleTests
 
     <Fact>
     Sub AddWritesTheScheduleFilesAndChangeRewritesTheIndex()
-        Using main As frmMain = StartMain("A,Alice,alice@example.com", "B,Bob,bob@example.com"), user As New User
+        Using main As frmMain = StartMain("A,Alice,alice@example.com", "no fields", "B,Bob,bob@example.com"), user As New User
+            Dim past As String = Tabbed(1, 3, 1, "2020/01/02 10:00:00", "Past")
+            File.WriteAllLines(Path.Combine(MyDataFolder, "SchIdx.dat"), {past})
+            File.WriteAllLines(Path.Combine(MyDataFolder, "1.dat"), {"[TITLE] Past"})
             Dim listed As String = Nothing, datAfterAdd As String() = Nothing, idxAfterAdd As String() = Nothing
             Dim loadedBody As String = Nothing
             Dim day As Date = Today.AddDays(1)
@@ -27,7 +30,7 @@ Public Class ScheduleTests
                                            WaitFor(Function() i.lstSchedule.Items.Count = 1 AndAlso CStr(i.lstSchedule.Items(0)).Contains("Plan"))
                                            listed = CStr(i.lstSchedule.Items(0))
                                            idxAfterAdd = DataLines("SchIdx.dat")
-                                           datAfterAdd = DataLines(idxAfterAdd(0).Split(CChar(vbTab))(0) & ".dat")
+                                           datAfterAdd = DataLines(idxAfterAdd(1).Split(CChar(vbTab))(0) & ".dat")
                                            user.Answer(Of frmSchedule)(Sub(s)
                                                                           loadedBody = s.txtBody.Text
                                                                           s.txtTitle.Text = "Changed"
@@ -39,13 +42,13 @@ Public Class ScheduleTests
                                        End Sub)
             main.MenuItem15.PerformClick()
             Assert.StartsWith("送信対象のアドレスが選択されていません。", Assert.Single(user.Messages))
-            Dim number As String = idxAfterAdd(0).Split(CChar(vbTab))(0)
-            Assert.Equal({Tabbed(number, 0, 1, Format(day, "yyyy/MM/dd") & " 9:30:00", "Plan for [SIMEI] today")}, idxAfterAdd)
+            Assert.Equal({past, Tabbed(2, 0, 1, Format(day, "yyyy/MM/dd") & " 9:30:00", "Plan for [SIMEI] today")}, idxAfterAdd)
+            Assert.Equal({"[TITLE] Past"}, DataLines("1.dat"))
             Assert.Equal({"[TITLE] Plan for [SIMEI] today", "[BODY] Line one has words", "[BODY] second line [MAILADDRESS]",
                           "[LIST] " & Tabbed("B", "Bob", "bob@example.com")}, datAfterAdd)
             Assert.Equal(Format(day, "yyyy/MM/dd") & " 09:30 [未送信] Plan for [SIMEI] today(1件)", listed)
-            Assert.Equal("Line one has words" & vbCrLf & "second line [MAILADDRESS]" & vbCrLf, loadedBody)
-            Assert.EndsWith(vbTab & "Changed", Assert.Single(DataLines("SchIdx.dat")))
+            Assert.Equal("Line one has words" & vbCrLf & "second line [MAILADDRESS]", loadedBody)
+            Assert.Equal({past, Tabbed(2, 0, 1, Format(day, "yyyy/MM/dd") & " 9:30:00", "Changed")}, DataLines("SchIdx.dat"))
         End Using
     End Sub
 
@@ -86,6 +89,45 @@ Public Class ScheduleTests
         Assert.Equal(Tabbed(2, 0, 1, Format(Today.AddDays(2), "yyyy/MM/dd") & " 10:00:00", "Sent"), afterReset(1))
         Assert.Equal(1, afterDelete)
         Assert.Equal({Tabbed(1, 3, 1, "2020/01/02 10:00:00", "Past")}, DataLines("SchIdx.dat"))
+    End Sub
+
+    <Fact>
+    Sub ListRowsMapToTheirSchedulesWhateverTheHour()
+        SetUpData()
+        Dim day As String = Format(Today.AddDays(1), "yyyy/MM/dd")
+        File.WriteAllLines(Path.Combine(MyDataFolder, "SchIdx.dat"), {Tabbed(1, 0, 1, day & " 10:00:00", "Ten"), Tabbed(2, 0, 1, day & " 9:00:00", "Nine")})
+        Using main As New frmMain, user As New User
+            user.Answer(Of frmSchIndex)(Sub(i)
+                                           WaitFor(Function() i.lstSchedule.Items.Count = 2)
+                                           i.lstSchedule.SelectedIndex = 0
+                                           i.btnDel.PerformClick()
+                                           i.btnClose.PerformClick()
+                                       End Sub)
+            main.Show()
+            main.MenuItem15.PerformClick()
+        End Using
+        Assert.Equal({Tabbed(1, 0, 1, day & " 10:00:00", "Ten")}, DataLines("SchIdx.dat"))
+    End Sub
+
+    <Fact>
+    Sub DueScheduleWaitsForARunningMergeSend()
+        If Now.Second >= 50 Then Threading.Thread.Sleep(11000)
+        SetUpData("A,Alice,alice@example.com")
+        ClearMail()
+        File.WriteAllLines(Path.Combine(MyDataFolder, "SchIdx.dat"), {Tabbed(1, 0, 1, Format(Now, "yyyy/MM/dd HH:mm") & ":00", "Due"),
+                                                                      Tabbed(2, 0, 1, Format(Today.AddDays(1), "yyyy/MM/dd") & " 10:00:00", "Later")})
+        File.WriteAllLines(Path.Combine(MyDataFolder, "1.dat"), {"[TITLE] Due", "[BODY] body", "[LIST] " & Tabbed("B", "Bob", "bob@example.com")})
+        Using main As New frmMain, user As New User
+            main.Show()
+            main.txtBody.Text = "Now"
+            main.btnAllTaisho.PerformClick()
+            MySleepTime = 150
+            main.btnSendMail.PerformClick()
+            WaitFor(Function() DataLines("SchIdx.dat")(0).Split(CChar(vbTab))(1) = "3")
+            Assert.Equal(2, user.Messages.Count)
+        End Using
+        Assert.Equal("3", DataLines("SchIdx.dat")(0).Split(CChar(vbTab))(1))
+        Assert.Equal({"alice@example.com", "bob@example.com"}, Received().Select(Function(m) m.To.Mailboxes.Single().Address))
     End Sub
 
     <Fact>
