@@ -363,6 +363,7 @@ Public Class frmMain
 
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
+                MailSender.Dispose()
                 enableSendCommand()
 
             End Try
@@ -469,8 +470,11 @@ Public Class frmMain
 
                 ' One MailMessage is reused for every recipient. To and Attachments are cleared
                 ' first so each message goes to exactly one address, and the attachment is opened
-                ' again for each send.
+                ' again for each send, the previous one released.
                 MailSender.To.Clear()
+                For Each atc As Attachment In MailSender.Attachments
+                    atc.Dispose()
+                Next
                 MailSender.Attachments.Clear()
 
                 MailSender.From = New MailAddress(MyFromAddress, MyFromName)
@@ -712,8 +716,8 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Connects to POP3 on the fixed port 110, logs in with USER and PASS, then sends QUIT. No mail
-    ''' is read, and server replies are not checked.
+    ''' Connects to POP3 on the fixed port 110, logs in with USER and PASS, sends QUIT and closes the
+    ''' connection. No mail is read, and server replies are not checked.
     ''' </summary>
     Private Sub LoginPopServer()
 
@@ -745,6 +749,8 @@ Public Class frmMain
             MessageBox.Show(ex.Message)
             Exit Sub
 
+        Finally
+            pClient.Close()
         End Try
 
     End Sub

@@ -408,6 +408,8 @@ Public Class frmSchedule
                 MessageBox.Show(ex.Message)
             End Try
         End If
+        mm.Dispose()
+        sc.Dispose()
 
     End Sub
 
@@ -431,6 +433,8 @@ Public Class frmSchedule
             SendData(ns, "QUIT")
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+        Finally
+            tcp.Close()
         End Try
     End Sub
 

@@ -98,7 +98,7 @@ Module mdlCommon
             SchCount = cnt
 
         Catch ex As Exception
-
+            FileClose(IdxFileNo)
         End Try
 
     End Sub
@@ -246,6 +246,8 @@ Module mdlCommon
 
         Catch ex As Exception
 
+            ' Closed first, so that saving the settings dialog can rewrite the file.
+            FileClose(CInt(file))
             Dim frmC As frmConfig
             frmC = New frmConfig
 
