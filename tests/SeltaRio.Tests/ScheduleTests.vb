@@ -123,7 +123,7 @@ Public Class ScheduleTests
             main.btnAllTaisho.PerformClick()
             MySleepTime = 150
             main.btnSendMail.PerformClick()
-            WaitFor(Function() DataLines("SchIdx.dat")(0).Split(CChar(vbTab))(1) = "3")
+            WaitFor(Function() DataLines("SchIdx.dat")(0).Split(CChar(vbTab))(1) = "3", 20)
             Assert.Equal(2, user.Messages.Count)
         End Using
         Assert.Equal("3", DataLines("SchIdx.dat")(0).Split(CChar(vbTab))(1))
