@@ -342,8 +342,6 @@ Public Class frmMain
             MailSender.To.Clear()
             MailSender.Attachments.Clear()
 
-            MailSender.From = New MailAddress(MyFromAddress, MyFromName)
-            MailSender.To.Add(New MailAddress(MyFromAddress, MyFromName))
             MailSender.Subject = msgTitle
             MailSender.Body = msgBody
             If Not (txtAtachment.Text = "") And Not (Dir(txtAtachment.Text) = "") Then
@@ -352,6 +350,9 @@ Public Class frmMain
 
             Try
 
+                ' An empty or unparseable sender address is reported like a failed send.
+                MailSender.From = New MailAddress(MyFromAddress, MyFromName)
+                MailSender.To.Add(New MailAddress(MyFromAddress, MyFromName))
                 If MyPopLogin = True Then
                     LoginPopServer()
                 End If
@@ -477,7 +478,6 @@ Public Class frmMain
                 Next
                 MailSender.Attachments.Clear()
 
-                MailSender.From = New MailAddress(MyFromAddress, MyFromName)
                 MailSender.Subject = msgTitle
                 MailSender.Body = msgBody
                 If Not (txtAtachment.Text = "") And (Not (Dir(txtAtachment.Text) = "")) Then
@@ -492,6 +492,7 @@ Public Class frmMain
                 ' logged. The log therefore lists successful addresses alone, and SendCount plus
                 ' MiSendCount equals count.
                 Try
+                    MailSender.From = New MailAddress(MyFromAddress, MyFromName)
                     MailSender.To.Add(New MailAddress(SelectUser(2), SelectUser(1)))
                     MailObj.Send(MailSender)
                     PrintLine(fno, " SEND  > " & SelectUser(2))

@@ -391,12 +391,12 @@ Public Class frmSchedule
             mm.To.Clear()
             mm.Attachments.Clear()
 
-            mm.From = New System.Net.Mail.MailAddress(MyFromAddress, MyFromName)
-            mm.To.Add(New System.Net.Mail.MailAddress(MyFromAddress, MyFromName))
             mm.Subject = SendTitleData
             mm.Body = SendBodyData
 
             Try
+                mm.From = New System.Net.Mail.MailAddress(MyFromAddress, MyFromName)
+                mm.To.Add(New System.Net.Mail.MailAddress(MyFromAddress, MyFromName))
                 If MyPopLogin Then
                     Call LoginPopServer()
                 End If

@@ -47,6 +47,11 @@ Public Class SendTests
             Assert.Empty(Received())
             Assert.Equal(4, user.Messages.Count)
             Assert.NotEqual("テスト送信しました。", user.Messages(3))
+            MyFromAddress = ""
+            main.btnCheckSend.PerformClick()
+            Assert.Equal(6, user.Messages.Count)
+            Assert.NotEqual("テスト送信しました。", user.Messages(5))
+            Assert.True(main.Enabled)
         End Using
     End Sub
 
@@ -61,10 +66,14 @@ Public Class SendTests
                                            s.txtTitle.Text = "Plan for [SIMEI]"
                                            s.txtBody.Text = "[MAILADDRESS]"
                                            s.btnCheckSend.PerformClick()
+                                           MyFromAddress = ""
+                                           s.btnCheckSend.PerformClick()
                                            s.btnCancel.PerformClick()
                                        End Sub)
             main.MenuItem15.PerformClick()
-            Assert.Equal({"差出人アドレスへテスト送信します。", "テスト送信しました。"}, user.Messages)
+            Assert.Equal({"差出人アドレスへテスト送信します。", "テスト送信しました。"}, user.Messages.Take(2))
+            Assert.Equal(4, user.Messages.Count)
+            Assert.NotEqual("テスト送信しました。", user.Messages(3))
         End Using
         Dim m As MimeKit.MimeMessage = Assert.Single(Received())
         Assert.Equal({"me@example.com", "Plan for Sender", "me@example.com"}, {m.To.Mailboxes.Single().Address, m.Subject, m.TextBody})
@@ -127,6 +136,10 @@ Public Class SendTests
             main.btnSendMail.PerformClick()
             Assert.StartsWith("添付に指定したファイルが見つかりません。", user.Messages(0))
             Assert.StartsWith("1件を送信しました。" & vbCrLf & "1件が送信できませんでした。", user.Messages(2))
+            Assert.True(main.Enabled)
+            MyFromAddress = ""
+            main.btnSendMail.PerformClick()
+            Assert.StartsWith("0件を送信しました。" & vbCrLf & "2件が送信できませんでした。", user.Messages.Last())
             Assert.True(main.Enabled)
         End Using
         Assert.Empty(Assert.Single(Received()).Attachments)
