@@ -280,6 +280,12 @@ Public Class frmSchedule
             End If
         End If
 
+        ' A time that CDate cannot read, such as 25 時, would end ReadSchedule at its line.
+        If Not IsDate(Format(dtpDate.Value, "yyyy/MM/dd") & " " & txtHour.Text & ":" & txtMinute.Text & ":00") Then
+            MessageBox.Show("送信日時が正しくありません。", MyAppName, MessageBoxButtons.OK)
+            Exit Sub
+        End If
+
         SCount = FreeFile()
         If SchCurIdx = 0 Then
             SettingFileName = MyDataFolder & "\" & Trim(SchMaxIdx + 1) & ".dat"
