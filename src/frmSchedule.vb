@@ -254,6 +254,7 @@ Public Class frmSchedule
         Dim sBufArray() As String
         Dim Message As String
         Dim Result As DialogResult
+        Dim SendDateTime As String
 
         If Not grpSch.Enabled Then
             Message = "更新するにはステータスを未送信に変更する必要があります。" & Chr(13) & Chr(10) & "変更しますか？"
@@ -281,7 +282,8 @@ Public Class frmSchedule
         End If
 
         ' A time that CDate cannot read, such as 25 時, would end ReadSchedule at its line.
-        If Not IsDate(Format(dtpDate.Value, "yyyy/MM/dd") & " " & txtHour.Text & ":" & txtMinute.Text & ":00") Then
+        SendDateTime = Format(dtpDate.Value, "yyyy/MM/dd") & " " & txtHour.Text & ":" & txtMinute.Text & ":00"
+        If Not IsDate(SendDateTime) Then
             MessageBox.Show("送信日時が正しくありません。", MyAppName, MessageBoxButtons.OK)
             Exit Sub
         End If
@@ -309,12 +311,12 @@ Public Class frmSchedule
         If SchCurIdx = 0 Then
             SCount = FreeFile()
             FileOpen(SCount, MyDataFolder & "\SchIdx.dat", OpenMode.Append)
-            sBuf = Trim(SchMaxIdx + 1) & vbTab & "0" & vbTab & lvTaisho.Items.Count & vbTab & Format(dtpDate.Value, "yyyy/MM/dd") & " " & txtHour.Text & ":" & txtMinute.Text & ":00" & vbTab & txtTitle.Text
+            sBuf = Trim(SchMaxIdx + 1) & vbTab & "0" & vbTab & lvTaisho.Items.Count & vbTab & SendDateTime & vbTab & txtTitle.Text
             PrintLine(SCount, sBuf)
             FileClose(SCount)
         Else
             SchTitle(SchIdx) = txtTitle.Text
-            SchDateTime(SchIdx) = Format(dtpDate.Value, "yyyy/MM/dd") & " " & txtHour.Text & ":" & txtMinute.Text & ":00"
+            SchDateTime(SchIdx) = SendDateTime
             SchMailCount(SchIdx) = lvTaisho.Items.Count
             SaveSchedule()
         End If
