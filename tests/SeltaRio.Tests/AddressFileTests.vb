@@ -1,4 +1,4 @@
-''' <summary>Jobs 3 and 4: the main window's ファイル menu and the address book editor.</summary>
+''' <summary>The main window's ファイル menu and the address book editor.</summary>
 Public Class AddressFileTests
 
     <Fact>

@@ -1,4 +1,4 @@
-''' <summary>Jobs 1, 2, 5, 10, 11, 12 and 13: start, address list, settings, log, restore, about, manual.</summary>
+''' <summary>Start, address list, settings, log, restore, about and manual.</summary>
 Public Class MainFormTests
 
     <Fact>

@@ -1,4 +1,4 @@
-''' <summary>Jobs 8 and 9: schedules in frmSchIndex and frmSchedule, and their sending by frmMain's timer.</summary>
+''' <summary>Schedules in frmSchIndex and frmSchedule, and their sending by frmMain's timer.</summary>
 Public Class ScheduleTests
 
     Private Shared Function Tabbed(ParamArray fields() As Object) As String

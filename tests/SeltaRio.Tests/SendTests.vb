@@ -1,4 +1,4 @@
-''' <summary>Jobs 6 and 7: the test send and the mail-merge send, through the mail servers of stubs/.</summary>
+''' <summary>The test send and the mail-merge send, through the mail servers of stubs/.</summary>
 Public Class SendTests
 
     Private Shared Function StartWithMessage(ParamArray addressLines() As String) As frmMain
