@@ -155,7 +155,7 @@ Module mdlCommon
     ''' </summary>
     Public Sub ReadConfig()
 
-        Dim file As String
+        Dim file As Integer
         Dim line As String
         Dim tmp() As String
         Dim wk As String
@@ -164,13 +164,13 @@ Module mdlCommon
         RiyoSeigen = True
 
         Try
-            file = CStr(FreeFile())
+            file = FreeFile()
 
-            FileOpen(CInt(file), MyDataFolder & "\mailsender.ini", OpenMode.Input)
+            FileOpen(file, MyDataFolder & "\mailsender.ini", OpenMode.Input)
 
-            Do Until EOF(CInt(file))
+            Do Until EOF(file)
 
-                line = LineInput(CInt(file))
+                line = LineInput(file)
 
                 tmp = Split(line, ":")
                 wk = Trim(UCase(tmp(0)))
@@ -242,12 +242,12 @@ Module mdlCommon
 
             Loop
 
-            FileClose(CInt(file))
+            FileClose(file)
 
         Catch ex As Exception
 
             ' Closed first, so that saving the settings dialog can rewrite the file.
-            FileClose(CInt(file))
+            FileClose(file)
             Dim frmC As frmConfig
             frmC = New frmConfig
 
@@ -259,9 +259,9 @@ Module mdlCommon
             ' Dir returns "" when the file does not exist, so an empty address file is created for
             ' later reads.
             If Dir(MyAddressFile) = "" Then
-                file = CStr(FreeFile())
-                FileOpen(CInt(file), MyAddressFile, OpenMode.Output)
-                FileClose(CInt(file))
+                file = FreeFile()
+                FileOpen(file, MyAddressFile, OpenMode.Output)
+                FileClose(file)
             End If
 
         End Try
