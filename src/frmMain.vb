@@ -460,12 +460,12 @@ Public Class frmMain
                 SelectUser(2) = lvTaisho.Items(i).SubItems(2).Text
 
                 msgTitle = txtTitle.Text
-                msgTitle = Replace(msgTitle, "[SIMEI]", Replace(SelectUser(1), Chr(9), ""))
+                msgTitle = Replace(msgTitle, "[SIMEI]", Replace(SelectUser(1), vbTab, ""))
                 msgTitle = Replace(msgTitle, "[BUNRUI]", SelectUser(0))
                 msgTitle = Replace(msgTitle, "[MAILADDRESS]", SelectUser(2))
 
                 msgBody = txtBody.Text
-                msgBody = Replace(msgBody, "[SIMEI]", Replace(SelectUser(1), Chr(9), ""))
+                msgBody = Replace(msgBody, "[SIMEI]", Replace(SelectUser(1), vbTab, ""))
                 msgBody = Replace(msgBody, "[BUNRUI]", SelectUser(0))
                 msgBody = Replace(msgBody, "[MAILADDRESS]", SelectUser(2))
 

@@ -146,7 +146,7 @@ Public Class frmSchedule
             Loop
             FileClose(SCount)
         Catch ex As Exception
-            MessageBox.Show("アドレスファイルが見つかりません。" & Chr(13) & Chr(10) & "設定画面でファイルを指定するか、アドレス管理画面でアドレスを保存してください。" & Chr(13) & Chr(10) & ex.Message, MyAppName, MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            MessageBox.Show("アドレスファイルが見つかりません。" & vbCrLf & "設定画面でファイルを指定するか、アドレス管理画面でアドレスを保存してください。" & vbCrLf & ex.Message, MyAppName, MessageBoxButtons.OK, MessageBoxIcon.Stop)
             Exit Sub
         End Try
 
@@ -257,7 +257,7 @@ Public Class frmSchedule
         Dim SendDateTime As String
 
         If Not grpSch.Enabled Then
-            Message = "更新するにはステータスを未送信に変更する必要があります。" & Chr(13) & Chr(10) & "変更しますか？"
+            Message = "更新するにはステータスを未送信に変更する必要があります。" & vbCrLf & "変更しますか？"
             Result = MessageBox.Show(Message, MyAppName, MessageBoxButtons.YesNo)
             If Result = DialogResult.Yes Then
                 grpSch.Enabled = True
@@ -271,12 +271,12 @@ Public Class frmSchedule
         End If
 
         If lvTaisho.Items.Count = 0 Then
-            Message = "送信対象のアドレスが選択されていません。" & Chr(13) & Chr(10) & "スケジュール登録を行うには送信対象を選択する必要があります。"
+            Message = "送信対象のアドレスが選択されていません。" & vbCrLf & "スケジュール登録を行うには送信対象を選択する必要があります。"
             Result = MessageBox.Show(Message, MyAppName, MessageBoxButtons.OK)
             Exit Sub
         Else
             If RiyoSeigen And lvTaisho.Items.Count > SeigenSu Then
-                Message = "使用制限中です。" & Chr(13) & Chr(10) & "使用制限中でもスケジュール機能を利用できますが、一度に送信できるのは" & SeigenSu & "件です。"
+                Message = "使用制限中です。" & vbCrLf & "使用制限中でもスケジュール機能を利用できますが、一度に送信できるのは" & SeigenSu & "件です。"
                 MessageBox.Show(Message, MyAppName, MessageBoxButtons.OK)
             End If
         End If
