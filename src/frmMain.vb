@@ -865,7 +865,7 @@ Public Class frmMain
             ' the timer ticks every second, a schedule matches about 60 times within its minute.
             ' Setting status 1 and saving it first makes the later ticks skip it. A schedule whose
             ' minute passes with no tick running is not picked up by this check afterwards.
-            If SchStatus(i) = 0 And Format(SchDateTime(i), "yyyy/MM/dd HH:mm") = Format(Now, "yyyy/MM/dd HH:mm") Then
+            If SchStatus(i) = SojuStatus.SchStatusState.Minso And Format(SchDateTime(i), "yyyy/MM/dd HH:mm") = Format(Now, "yyyy/MM/dd HH:mm") Then
                 SchStatus(i) = 1
                 SaveSchedule()
                 ' The flag is cleared before sending because Sleep pumps messages. Later ticks

@@ -113,7 +113,7 @@ Module mdlCommon
         SchAriFlg = False
 
         For cnt = 1 To SchCount
-            If SchStatus(cnt) = 0 Then
+            If SchStatus(cnt) = SojuStatus.SchStatusState.Minso Then
                 If SchDateTime(cnt) > Now Then
                     SchAriFlg = True
                 End If
