@@ -522,7 +522,7 @@ Public Class frmMain
 
         Dim fno As Integer
         Dim SendCount As Integer, MiSendCount As Integer
-        Dim i As Integer, icnt As Integer, idy As Integer
+        Dim i As Integer, DatFileNo As Integer, idy As Integer
 
         Dim msgBody As String, msgTitle As String = ""
         Dim MailSender As MailMessage
@@ -565,12 +565,12 @@ Public Class frmMain
 
         Try
 
-            icnt = FreeFile()
+            DatFileNo = FreeFile()
             ' The schedule body lives in MyDataFolder\<idx>.dat, so idx 5 reads "5.dat".
-            FileOpen(icnt, MyDataFolder & "\" & Trim(CStr(idx)) & ".dat", OpenMode.Input)
-            While Not EOF(icnt)
+            FileOpen(DatFileNo, MyDataFolder & "\" & Trim(CStr(idx)) & ".dat", OpenMode.Input)
+            While Not EOF(DatFileNo)
 
-                ReadData = LineInput(icnt)
+                ReadData = LineInput(DatFileNo)
                 splitData = Split(ReadData, " ")
                 If Not splitData(0) = "" Then
                     Select Case splitData(0)
@@ -587,7 +587,7 @@ Public Class frmMain
                 End If
 
             End While
-            FileClose(icnt)
+            FileClose(DatFileNo)
 
             ' Unlike the manual send, which refuses outright, a scheduled send over the limit is
             ' logged and cut to the first SeigenSu entries.

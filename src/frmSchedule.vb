@@ -110,33 +110,33 @@ Public Class frmSchedule
         ' 備考： 登録済み件数を数える
         '=======================================================================================
         lvKoho.Items.Clear()
-        Dim SCount As Integer
+        Dim FileNo As Integer
         Dim MyBuf As String
         Dim i As Integer
 
-        Dim Boering As Boolean
+        Dim NotChosen As Boolean
         Dim AddressString As String
-        Dim TaishoStrring As String
+        Dim TaishoString As String
         Dim AddItem() As String
 
         Try
-            SCount = FreeFile()
-            FileOpen(SCount, MyAddressFile, OpenMode.Input)
-            Do Until EOF(SCount)
-                MyBuf = LineInput(SCount)
+            FileNo = FreeFile()
+            FileOpen(FileNo, MyAddressFile, OpenMode.Input)
+            Do Until EOF(FileNo)
+                MyBuf = LineInput(FileNo)
                 AddItem = Split(MyBuf, ",")
                 If UBound(AddItem) >= 2 AndAlso AddItem(0).Length > 0 AndAlso AddItem(1).Length > 0 AndAlso AddItem(2).Length > 0 Then
                     If InStr(AddItem(2), "@") > 1 And Not AddItem(2).Substring(AddItem(2).Length - 1, 1) = "@" Then
                         AddressString = AddItem(0) & vbTab & AddItem(1) & vbTab & AddItem(2)
-                        Boering = True
+                        NotChosen = True
                         For i = 0 To lvTaisho.Items.Count - 1
-                            TaishoStrring = lvTaisho.Items.Item(i).Text & vbTab & lvTaisho.Items.Item(i).SubItems(1).Text & vbTab & lvTaisho.Items.Item(i).SubItems(2).Text
-                            If AddressString = TaishoStrring Then
-                                Boering = False
+                            TaishoString = lvTaisho.Items.Item(i).Text & vbTab & lvTaisho.Items.Item(i).SubItems(1).Text & vbTab & lvTaisho.Items.Item(i).SubItems(2).Text
+                            If AddressString = TaishoString Then
+                                NotChosen = False
                                 Exit For
                             End If
                         Next
-                        If Boering = True Then
+                        If NotChosen = True Then
                             lvKoho.Items.Add(AddItem(0))
                             lvKoho.Items.Item(lvKoho.Items.Count - 1).SubItems.Add(AddItem(1))
                             lvKoho.Items.Item(lvKoho.Items.Count - 1).SubItems.Add(AddItem(2))
@@ -144,7 +144,7 @@ Public Class frmSchedule
                     End If
                 End If
             Loop
-            FileClose(SCount)
+            FileClose(FileNo)
         Catch ex As Exception
             MessageBox.Show("アドレスファイルが見つかりません。" & vbCrLf & "設定画面でファイルを指定するか、アドレス管理画面でアドレスを保存してください。" & vbCrLf & ex.Message, MyAppName, MessageBoxButtons.OK, MessageBoxIcon.Stop)
             Exit Sub
@@ -161,6 +161,7 @@ Public Class frmSchedule
         ' 備考： なし
         '=======================================================================================
         Dim SCount As Integer
+        Dim FileNo As Integer
         Dim MyBuf As String
         Dim StrLine() As String
         Dim StrItems() As String
@@ -213,10 +214,10 @@ Public Class frmSchedule
             txtTitle.Text = SchTitle(SchIdx)
 
             Try
-                SCount = FreeFile()
-                FileOpen(SCount, MyDataFolder & "\" & SchCurIdx & ".dat", OpenMode.Input)
-                Do Until EOF(SCount)
-                    MyBuf = LineInput(SCount)
+                FileNo = FreeFile()
+                FileOpen(FileNo, MyDataFolder & "\" & SchCurIdx & ".dat", OpenMode.Input)
+                Do Until EOF(FileNo)
+                    MyBuf = LineInput(FileNo)
                     StrLine = Split(MyBuf, " ")
                     If Not StrLine(0) = "" Then
                         Select Case StrLine(0)
@@ -230,7 +231,7 @@ Public Class frmSchedule
                         End Select
                     End If
                 Loop
-                FileClose(SCount)
+                FileClose(FileNo)
                 ' The line break after the last body line is not part of the body.
                 If txtBody.Text.EndsWith(vbCrLf) Then txtBody.Text = txtBody.Text.Substring(0, txtBody.Text.Length - 2)
             Catch ex As Exception
@@ -248,7 +249,7 @@ Public Class frmSchedule
         ' 備考： なし
         '=======================================================================================
         Dim i As Integer
-        Dim SCount As Integer
+        Dim FileNo As Integer
         Dim SettingFileName As String
         Dim sBuf As String
         Dim sBufArray() As String
@@ -288,32 +289,32 @@ Public Class frmSchedule
             Exit Sub
         End If
 
-        SCount = FreeFile()
+        FileNo = FreeFile()
         If SchCurIdx = 0 Then
             SettingFileName = MyDataFolder & "\" & Trim(SchMaxIdx + 1) & ".dat"
         Else
             SettingFileName = MyDataFolder & "\" & Trim(SchCurIdx) & ".dat"
         End If
-        FileOpen(SCount, SettingFileName, OpenMode.Output)
+        FileOpen(FileNo, SettingFileName, OpenMode.Output)
         sBuf = "[TITLE] " & txtTitle.Text
-        PrintLine(SCount, sBuf)
+        PrintLine(FileNo, sBuf)
         sBufArray = txtBody.Lines
         For Each sBuf In sBufArray
             sBuf = "[BODY] " & sBuf
-            PrintLine(SCount, sBuf)
+            PrintLine(FileNo, sBuf)
         Next
         For i = 0 To lvTaisho.Items.Count - 1
             sBuf = "[LIST] " & lvTaisho.Items.Item(i).Text & vbTab & lvTaisho.Items.Item(i).SubItems(1).Text & vbTab & lvTaisho.Items.Item(i).SubItems(2).Text
-            PrintLine(SCount, sBuf)
+            PrintLine(FileNo, sBuf)
         Next
-        FileClose(SCount)
+        FileClose(FileNo)
 
         If SchCurIdx = 0 Then
-            SCount = FreeFile()
-            FileOpen(SCount, MyDataFolder & "\SchIdx.dat", OpenMode.Append)
+            FileNo = FreeFile()
+            FileOpen(FileNo, MyDataFolder & "\SchIdx.dat", OpenMode.Append)
             sBuf = Trim(SchMaxIdx + 1) & vbTab & "0" & vbTab & lvTaisho.Items.Count & vbTab & SendDateTime & vbTab & txtTitle.Text
-            PrintLine(SCount, sBuf)
-            FileClose(SCount)
+            PrintLine(FileNo, sBuf)
+            FileClose(FileNo)
         Else
             SchTitle(SchIdx) = txtTitle.Text
             SchDateTime(SchIdx) = SendDateTime
