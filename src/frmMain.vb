@@ -379,7 +379,7 @@ Public Class frmMain
         Dim SendCount As Integer, MiSendCount As Integer
         Dim i As Integer
 
-        Dim msgBody As String, msgTitle As String, msgAtach As String
+        Dim msgBody As String, msgTitle As String
         Dim MailSender As MailMessage
         Dim MailObj As SmtpClient
         Dim ret As DialogResult
@@ -448,10 +448,6 @@ Public Class frmMain
             If MyPopLogin = True Then
                 LoginPopServer()
             End If
-
-            msgTitle = txtTitle.Text
-            msgBody = txtBody.Text
-            msgAtach = txtAtachment.Text
 
             For i = 0 To count - 1
 
@@ -705,8 +701,8 @@ Public Class frmMain
     ''' stops the timer once it drops below zero, so a value of 3 takes four ticks (2, 1, 0, -1).
     ''' DoEvents keeps the window painting, and it also lets tmrSchedule fire during the wait.
     ''' </summary>
-    Private Sub Sleep(ByVal SleepTime As Double)
-        SleepCount = CLng(SleepTime)
+    Private Sub Sleep(ByVal SleepTime As Long)
+        SleepCount = SleepTime
         Timer1.Start()
         ' The loop ends only when the counter is exactly -1. Timer1_Tick stops the timer at that
         ' value, so the count never goes lower.

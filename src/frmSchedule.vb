@@ -1,7 +1,6 @@
 Imports System.Net.Sockets
 
 Public Class frmSchedule
-    Dim CurIdx As Integer
 
     Public Sub New()
         InitializeComponent()
